@@ -24,8 +24,6 @@ Finish:
     End Sub
 
 
-    Const lenPhotoCommon = 12
-    Dim lenStandardCommon
 
     Public Sub EndFormattingMeta2()
         Dim arr As String = ""

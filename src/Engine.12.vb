@@ -6,7 +6,6 @@ Imports Microsoft.WindowsAPICodePack.Shell.PropertySystem
 
 Partial Public Class Engine
 
-    Const lenPhotoCommon As Integer = 12
 
     Public Sub HighlightRows(ByVal strRange, ByVal intIndent)
 

@@ -7,7 +7,6 @@ Imports Microsoft.WindowsAPICodePack.Shell.PropertySystem
 
 Partial Public Class Engine
 
-    Public Delegate Sub ProgressChangedEventHandler(ByVal sender As Engine)
 
     Public Function ListRecipients(ByVal myRecipients)
         ' A failing property read skips only that statement; the loop continues.

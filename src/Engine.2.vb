@@ -2,7 +2,6 @@ Imports System.Globalization
 Imports System.Runtime
 Imports System.Threading.ThreadPool
 Imports System.Runtime.InteropServices.Marshal
-Imports System.Windows.Forms.MouseButtons
 
 
 Partial Public Class Engine

@@ -13,7 +13,6 @@ Imports System.Runtime.InteropServices.Marshal
 
 Partial Public Class Engine
 
-    Private Const lenPhotoCommon = 12, lenCalendar = 11 'to cover the unlikely maximum data length for stated fixed-length fields
     'XML Control Characters are forbidden for values of formulae for cells: <, >, &, ", '
 
 

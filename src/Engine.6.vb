@@ -68,18 +68,18 @@ Partial Public Class Engine
                             strTemp = item.filename
                         End If
                     End If
-                    If strTemp = "" Then strTemp = NoName
+                    If strTemp = "" Then strTemp = FP.NONAME
                     ' Each entry is the name followed by a bracketed part holding the hidden
                     ' marker, the size and the creation time, each only when present. For example,
                     ' a visible 12345-byte file with no creation time gives "a.txt (12,345 " plus
                     ' the bytes text plus ") ".
                     strTemp &= " ("
-                    If item.IsHidden Then strTemp &= HIDDEN
+                    If item.IsHidden Then strTemp &= FP.HIDDEN
                     If item.Size <> 0 Then
                         ' The " - " separator goes in only when something already follows the
                         ' opening bracket.
                         If Right(strTemp, 1) <> "(" Then strTemp &= " - "
-                        strTemp &= Format(item.Size, "#,##0") & " " & bytes
+                        strTemp &= Format(item.Size, "#,##0") & " " & FP.bytes
                     End If
 
                     ' A creation time that reads "00:00:00" is taken as unset and left out.

@@ -11,7 +11,6 @@ Partial Public Class Engine
         CurrentPath = My.Resources.FP.Formattingspreadsheet & " - 01/14"
         RaiseEvent ProgressChanged(Me)
         myIsBusy = False
-        myShouldCancel = False
 
         With xlApp
             .DisplayAlerts = False
