@@ -6,7 +6,7 @@ Imports System.Runtime.InteropServices
 ''' Excel stand-in saves the workbook; the window and message boxes are worked through X.
 ''' </summary>
 Public Class Run
-    Public Shared ReadOnly Exe As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../src/bin/Debug/net48/ZenmeZo.exe"))
+    Public Shared ReadOnly Exe As String = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(GetType(Run).Assembly.Location), "../../../../src/bin/Debug/net48/ZenmeZo.exe"))
     Public ReadOnly WorkFolder As String = Dirs.Make()
     Public ReadOnly Process As New Process
 
@@ -49,8 +49,13 @@ Public Class Run
         Xdotool("key --window " & WindowOf("^Cataloguing") & " Escape")
     End Sub
 
+    ''' <summary>The titles of all windows: for the progress window's labels, their texts.</summary>
+    Public Shared Function WindowTitles() As String()
+        Return Xdotool("search --name """" getwindowname %@").Split(ControlChars.Lf)
+    End Function
+
     Private Shared Function Xdotool(ByVal args As String) As String
-        Using p = Diagnostics.Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Using p = Diagnostics.Process.Start(New ProcessStartInfo("timeout", "60 xdotool " & args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Dim text = p.StandardOutput.ReadToEnd()
             p.WaitForExit()
             Return text.Trim()
@@ -60,16 +65,25 @@ Public Class Run
     ''' <summary>The workbook that Save As wrote: each sheet's rows, each row's cells.</summary>
     Public Function Saved() As Dictionary(Of String, List(Of String()))
         Dim book As New Dictionary(Of String, List(Of String()))
-        Dim rows As List(Of String()) = Nothing
         For Each line In File.ReadAllLines(Path.Combine(WorkFolder, "Book1.txt"))
             If line.StartsWith("[") AndAlso line.EndsWith("]") Then
-                rows = New List(Of String())
-                book(line.Trim("["c, "]"c)) = rows
+                book(line.Trim("["c, "]"c)) = New List(Of String())
             Else
-                rows.Add(line.Split(ControlChars.Tab))
+                book.Last().Value.Add(line.Split(ControlChars.Tab))
             End If
         Next
         Return book
+    End Function
+
+    ''' <summary>The Catalogue row whose name (column B) is given, as heading to cell; a heading met twice keeps its first cell.</summary>
+    Public Function Row(ByVal name As String) As Dictionary(Of String, String)
+        Dim rows = Saved()("Catalogue")
+        Dim cells = rows.First(Function(r) r.Length > 1 AndAlso r(1) = name)
+        Dim entry As New Dictionary(Of String, String)
+        For column = 0 To rows(3).Length - 1
+            If Not entry.ContainsKey(rows(3)(column)) Then entry(rows(3)(column)) = If(column < cells.Length, cells(column), "")
+        Next
+        Return entry
     End Function
 
     Public ReadOnly Property HasSaved As Boolean
@@ -106,8 +120,8 @@ End Class
 
 ''' <summary>Fresh folders for the tests' input and output.</summary>
 Public Module Dirs
-    Public Function Make(ParamArray ByVal parts() As String) As String
-        Dim folder = Path.Combine({Path.GetTempPath(), "zenmezo-tests", Guid.NewGuid().ToString("N")}.Concat(parts).ToArray())
+    Public Function Make() As String
+        Dim folder = Path.Combine(Path.GetTempPath(), "zenmezo-tests", Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
         Return folder
     End Function

@@ -123,12 +123,15 @@ Namespace Excel
         End Sub
 
         ' Each sheet under its name in square brackets, then its rows as tab-separated values.
+        ' The window's thread and the worker can both save at the end of a run: one after the other.
         Friend Sub SaveText()
-            Using w As New StreamWriter(Name & ".txt")
-                For i = 1 To Sheets.Count
-                    Sheets(i).WriteTo(w)
-                Next
-            End Using
+            SyncLock Me
+                Using w As New StreamWriter(Name & ".txt")
+                    For i = 1 To Sheets.Count
+                        Sheets(i).WriteTo(w)
+                    Next
+                End Using
+            End SyncLock
         End Sub
     End Class
 
