@@ -1,4 +1,3 @@
-Imports System.Drawing
 Imports System.IO.Packaging
 Imports System.Text
 Imports TagLib.IFD.Entries
