@@ -40,7 +40,7 @@ Partial Public Class Engine
         ' column index in the row.
         If startStandardAuthors <> 0 Then AddValueAsObject(ToAddMetadataString(intAddNum, startStandardAuthors), MetaDataFile2.author.valueasobjecT)
         If startStandardCategories <> 0 Then AddValueAsObject(ToAddMetadataString(intAddNum, startStandardCategories), MetaDataFile2.Category.valueasobjecT)
-        If startStandardComments <> 0 Then AddValueAsObject(ToAddMetadataString(intAddNum, startStandardComments), MetaDataFile2.Comment.valueasobjecT)
+        If startStandardComments <> 0 Then ToAddMetadataString(intAddNum, startStandardComments) = MetaDataFile2.Comment.Value
         If startStandardTags <> 0 Then AddValueAsObject(ToAddMetadataString(intAddNum, startStandardTags), MetaDataFile2.Keywords.valueasobjecT)
 
         If startStandardLessCommon <> 0 Then

@@ -118,8 +118,8 @@ Public Class JobTests
         Dim run As New Run(root)
         Assert.True(run.Ended())
         Dim report = run.Row("report.docx")
-        Assert.Equal({"Quarterly Report", "Acme Ltd", "Ann Smith; Bob Jones", "finance; budget", "Document"},
-                     {report("Title"), report("Company"), report("Authors"), report("Keywords"), report("Perceived Type")})
+        Assert.Equal({"Quarterly Report", "Acme Ltd", "Ann Smith; Bob Jones", "finance; budget", "Draft for review", "Document"},
+                     {report("Title"), report("Company"), report("Authors"), report("Keywords"), report("Comments"), report("Perceived Type")})
         Assert.Equal({"3", "512"}, {report("Page Count"), report("Word Count")})
         Assert.Equal(42 / 60 / 24, Double.Parse(report("Total Editing Time"), Globalization.CultureInfo.InvariantCulture), 9)
         Dim notes = run.Row("notes.txt")
@@ -133,8 +133,8 @@ Public Class JobTests
         Dim run As New Run(root)
         Assert.True(run.Ended())
         Dim photo = run.Row("photo.jpg")
-        Assert.Equal({"Canon", "EOS 5D", "400", "2.8", "64", "48"},
-                     {photo("Camera Manufacturer"), photo("Camera Model"), photo("ISO Speed"), photo("F Number"), photo("Horizontal Size"), photo("Vertical Size")})
+        Assert.Equal({"Canon", "EOS 5D", "400", "2.8", "64", "48", "2; 3; 0; 0"},
+                     {photo("Camera Manufacturer"), photo("Camera Model"), photo("ISO Speed"), photo("F Number"), photo("Horizontal Size"), photo("Vertical Size"), photo("Version ID")})
         Assert.Equal(-33.8688, Double.Parse(photo("Decimal Latitude"), Globalization.CultureInfo.InvariantCulture), 4)
         Assert.Equal(151.2093, Double.Parse(photo("Decimal Longitude"), Globalization.CultureInfo.InvariantCulture), 4)
         Assert.Matches("^-33\.868\d*,151\.209\d*$", photo("Google GPS"))
@@ -155,8 +155,8 @@ Public Class JobTests
         Dim run As New Run(root)
         Assert.True(run.Ended())
         Dim song = run.Row("song.wav")
-        Assert.Equal({"Ann Artist; Bob Artist", "Test Album", "Jazz", "3", "2021", "2", "44100", "1411200"},
-                     {song("Artist"), song("Album Title"), song("Genre"), song("Track Number"), song("Year"), song("Channel Count"), song("Sample Rate"), song("Encoding Bitrate")})
+        Assert.Equal({"Ann Artist; Bob Artist", "Test Album", "Various", "Jazz", "3", "2021", "2", "44100", "1411200"},
+                     {song("Artist"), song("Album Title"), song("Album Artist"), song("Genre"), song("Track Number"), song("Year"), song("Channel Count"), song("Sample Rate"), song("Encoding Bitrate")})
         Assert.Equal(1 / 86400, Double.Parse(song("Duration"), Globalization.CultureInfo.InvariantCulture), 9)
         Dim clip = run.Row("clip.avi")
         Assert.Equal({"320", "240"}, {clip("Frame Width"), clip("Frame Height")})

@@ -13,7 +13,7 @@ Public Module Samples
             End Using
             package.CreateRelationship(app.Uri, TargetMode.Internal, "http://schemas.openxmlformats.org/officeDocument/2006/relationships/extended-properties")
             With package.PackageProperties
-                .Title = "Quarterly Report" : .Creator = "Ann Smith; Bob Jones" : .Keywords = "finance; budget"
+                .Title = "Quarterly Report" : .Creator = "Ann Smith; Bob Jones" : .Keywords = "finance; budget" : .Description = "Draft for review"
             End With
         End Using
     End Sub
@@ -28,6 +28,8 @@ Public Module Samples
             Dim exif As TagLib.IFD.IFDTag = photo.GetTag(TagLib.TagTypes.TiffIFD, True)
             exif.Make = "Canon" : exif.Model = "EOS 5D" : exif.ISOSpeedRatings = 400
             exif.Latitude = -33.8688 : exif.Longitude = 151.2093
+            ' The GPS version as the four bytes cameras and exiftool write (TagLib writes it as text).
+            exif.GPSIFD.SetEntry(0, New ByteVectorIFDEntry(0, New TagLib.ByteVector(New Byte() {2, 3, 0, 0})))
             exif.ExifIFD.SetEntry(0, New RationalIFDEntry(&H829D, New Rational(28, 10)))
             photo.Save()
         End Using
@@ -41,7 +43,7 @@ Public Module Samples
         Dim wav = Path.Combine(folder, "song.wav")
         File.WriteAllBytes(wav, List("RIFF", "WAVE", Chunk("fmt ", format), Chunk("data", New Byte(44100 * 4 - 1) {})))
         Using song = TagLib.File.Create(wav)
-            song.Tag.Title = "Test Song" : song.Tag.Performers = {"Ann Artist", "Bob Artist"} : song.Tag.Album = "Test Album"
+            song.Tag.Title = "Test Song" : song.Tag.Performers = {"Ann Artist", "Bob Artist"} : song.Tag.Album = "Test Album" : song.Tag.AlbumArtists = {"Various"}
             song.Tag.Genres = {"Jazz"} : song.Tag.Track = 3 : song.Tag.Year = 2021
             song.Save()
         End Using

@@ -86,7 +86,7 @@ Namespace Microsoft.WindowsAPICodePack.Shell
                 If props.Duration.TotalSeconds > 0 Then Put(values, "Video.TotalBitrate", CUInt(length * 8 / props.Duration.TotalSeconds))
             End If
 
-            Put(values, "Music.AlbumArtist", tag.AlbumArtists)
+            Put(values, "Music.AlbumArtist", String.Join("; ", tag.AlbumArtists))
             Put(values, "Music.AlbumID", tag.MusicBrainzReleaseId)
             Put(values, "Music.AlbumTitle", tag.Album)
             Put(values, "Music.Artist", tag.Performers)

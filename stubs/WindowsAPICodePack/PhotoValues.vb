@@ -19,8 +19,7 @@ Namespace Microsoft.WindowsAPICodePack.Shell
 
         ' Key, directory, tag, kind. Kinds: V the value (a rational as a Double, a list of rationals as Double()),
         ' R the same plus its Numerator and Denominator (arrays for a list), T the tag's description, VT the value plus
-        ' its Text (the description), D a date, J bytes joined with dots (2.3.0.0). Where a key has several rows, the
-        ' first the file has wins.
+        ' its Text (the description), D a date. Where a key has several rows, the first the file has wins.
         Private ReadOnly Tags As Object(,) = {
             {"Photo.Aperture", SubIfd, ExifDirectoryBase.TagAperture, "R"},
             {"Photo.Brightness", SubIfd, ExifDirectoryBase.TagBrightnessValue, "R"},
@@ -89,7 +88,7 @@ Namespace Microsoft.WindowsAPICodePack.Shell
             {"GPS.Status", Gps, GpsDirectory.TagStatus, "V"},
             {"GPS.Track", Gps, GpsDirectory.TagTrack, "R"},
             {"GPS.TrackRef", Gps, GpsDirectory.TagTrackRef, "V"},
-            {"GPS.VersionID", Gps, GpsDirectory.TagVersionId, "J"},
+            {"GPS.VersionID", Gps, GpsDirectory.TagVersionId, "V"},
             {"Image.BitDepth", GetType(BmpHeaderDirectory), BmpHeaderDirectory.TagBitsPerPixel, "V"},
             {"Image.BitDepth", GetType(GifHeaderDirectory), GifHeaderDirectory.TagBitsPerPixel, "V"},
             {"Image.BitDepth", GetType(IcoDirectory), IcoDirectory.TagBitsPerPixel, "V"},
@@ -139,8 +138,6 @@ Namespace Microsoft.WindowsAPICodePack.Shell
                 Select Case kind
                     Case "T"
                         values(key) = directory.GetDescription(tag)
-                    Case "J"
-                        values(key) = String.Join(".", directory.GetByteArray(tag))
                     Case "D"
                         Dim taken As Date
                         If directory.TryGetDateTime(tag, taken) Then values(key) = taken
