@@ -14,12 +14,12 @@ Public Class JobTests
         Return root
     End Function
 
-    ''' <summary>Twenty folders of 150 files each, enough for a run that lasts some seconds.</summary>
+    ''' <summary>Twenty folders of 500 files each, enough for a run that lasts well past the tests' waits.</summary>
     Private Shared Function BigTree() As String
         Dim root = Dirs.Make()
         For folder = 1 To 20
             Directory.CreateDirectory(Path.Combine(root, "d" & folder))
-            For file = 1 To 150
+            For file = 1 To 500
                 IO.File.WriteAllText(Path.Combine(root, "d" & folder, "f" & file & ".txt"), "x")
             Next
         Next
@@ -85,7 +85,7 @@ Public Class JobTests
         run.PressCancel()
         Assert.True(run.Ended())
         Assert.Equal("Catalogue of " & root & "*", Title(run))
-        Assert.InRange(FileRows(run), 1, 2999)
+        Assert.InRange(FileRows(run), 1, 9999)
     End Sub
 
     <Fact>
@@ -97,7 +97,7 @@ Public Class JobTests
         run.CloseWindow()
         Assert.True(run.Ended())
         Assert.Equal("Catalogue of " & root & "*", Title(run))
-        Assert.InRange(FileRows(run), 1, 2999)
+        Assert.InRange(FileRows(run), 1, 9999)
     End Sub
 
     <Fact>

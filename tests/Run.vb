@@ -38,9 +38,11 @@ Public Class Run
         Return Xdotool("search --sync --onlyvisible --name """ & title & """").Split(ControlChars.Lf)(0)
     End Function
 
-    ''' <summary>Answers the message box (titled with the program's name) with Enter.</summary>
+    ''' <summary>Answers the message box (titled with the program's name) with Enter; fails when none shows.</summary>
     Public Sub AnswerMessage()
-        Xdotool("key --window " & WindowOf("^ZenmeZo$") & " Return")
+        Dim window = WindowOf("^ZenmeZo$")
+        Assert.True(window <> "", "No message box titled ZenmeZo showed.")
+        Xdotool("key --window " & window & " Return")
     End Sub
 
     ''' <summary>Presses Escape in the progress window, which clicks its Cancel button.</summary>
