@@ -103,9 +103,10 @@ Partial Public Class Engine
             ' G$1 is anchored to row 1 while the row references shift, so the fill-down keeps the
             ' base path from row 1 and reads each row's own cells. Column B is appended only when
             ' column D does not hold the folder label. A "#" is encoded as %23 because HYPERLINK
-            ' would otherwise treat it as the start of a location within the target. IFERROR
-            ' leaves the cell empty when the link cannot be built.
-            .activesheet.Cells(lngTitle + 1, 3).Formula = "=iferror(hyperlink(substitute(substitute(g$1 & g" & lngTitle + 1 & " & if(d" & lngTitle + 1 & "=""" & My.Resources.FP.Folder & """,""""" & ", b" & lngTitle + 1 & "),""#"",""%23""),"":"",""%3A""),""" & My.Resources.FP.Open & """),"""")"
+            ' would otherwise treat it as the start of a location within the target. A ":" is encoded
+            ' only after the base path, so its drive or scheme colon stays. IFERROR leaves the cell
+            ' empty when the link cannot be built.
+            .activesheet.Cells(lngTitle + 1, 3).Formula = "=iferror(hyperlink(substitute(g$1 & substitute(g" & lngTitle + 1 & " & if(d" & lngTitle + 1 & "=""" & My.Resources.FP.Folder & """,""""" & ", b" & lngTitle + 1 & "),"":"",""%3A""),""#"",""%23""),""" & My.Resources.FP.Open & """),"""")"
             ' In Excel's colour order this value is blue, and underline style 2 is a single
             ' underline.
             .activesheet.Cells(lngTitle + 1, 3).font.color = 16711680
@@ -120,7 +121,7 @@ Partial Public Class Engine
             '===============  Populate Column M    ========  
             CurrentPath = My.Resources.FP.Formattingspreadsheet & " - 05.3/14"
             RaiseEvent ProgressChanged(Me)
-            .activesheet.Cells(lngTitle + 1, 13).Formula = "=iferror(hyperlink(substitute(substitute(g$1 & g" & lngTitle + 1 & ",""#"",""%23""),"":"",""%3A""),""" & My.Resources.FP.Open & """),"""")"
+            .activesheet.Cells(lngTitle + 1, 13).Formula = "=iferror(hyperlink(substitute(g$1 & substitute(g" & lngTitle + 1 & ","":"",""%3A""),""#"",""%23""),""" & My.Resources.FP.Open & """),"""")"
             .activesheet.Cells(lngTitle + 1, 13).font.color = 16711680
             .activesheet.Cells(lngTitle + 1, 13).font.underline = 2
 

@@ -226,6 +226,7 @@ Partial Public Class Engine
         Catch ex As Exception
             WasError = True
             ErrorMessage = ex.Message
+            myIsBusy = False
 
             ' A handler that throws here is swallowed so the error path cannot raise a second
             ' exception out of Start.

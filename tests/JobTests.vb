@@ -53,7 +53,7 @@ Public Class JobTests
         Assert.Equal({"\", "a.txt", "b.csv", "\sub1", "c.txt", "\sub1/sub2", "d.log"}, rows.Skip(4).Take(7).Select(Function(r) r(1)))
         Dim file = run.Row("c.txt")
         Assert.Equal({".txt", Path.Combine(root, "sub1", "c.txt"), "1", "2"}, {file("File Type"), file("Folder and File Name"), file("Size"), file("Indent")})
-        Assert.StartsWith("=iferror(hyperlink(", file("Open"))
+        Assert.All({file("Open"), file("Folder")}, Sub(link) Assert.StartsWith("=iferror(hyperlink(substitute(g$1 & substitute(g", link))
         Assert.Equal("Folder", run.Row("\sub1")("File Type"))
         Dim input = run.Saved()("Input")
         Assert.Equal(root, input(2)(1))
