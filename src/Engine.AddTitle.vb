@@ -58,9 +58,9 @@ Partial Public Class Engine
                             Case Is = "Document"
                                 .activesheet.cells(lngTitle, intCol).Interior.ColorIndex = FolderBackgroundColorIndex(13) ' document
                             Case Is = "Image"
-                                .activesheet.cells(lngTitle, intCol).Interior.ColorIndex = FolderBackgroundColorIndex(lenPhotoCommon) ' image
+                                .activesheet.cells(lngTitle, intCol).Interior.ColorIndex = FolderBackgroundColorIndex(12) ' image
                             Case Is = "Media"
-                                .activesheet.cells(lngTitle, intCol).Interior.ColorIndex = FolderBackgroundColorIndex(lenCalendar) ' media
+                                .activesheet.cells(lngTitle, intCol).Interior.ColorIndex = FolderBackgroundColorIndex(11) ' media
                             Case Is = "Music"
                                 .activesheet.cells(lngTitle, intCol).Interior.ColorIndex = FolderBackgroundColorIndex(10)
                             Case Is = "Photo"
@@ -76,9 +76,9 @@ Partial Public Class Engine
                             Case Is = "Calendar"
                                 .activesheet.cells(lngTitle, intCol).Interior.ColorIndex = FolderBackgroundColorIndex(14) ' calendar message
                             Case Is = "Communication"
-                                .activesheet.cells(lngTitle, intCol).Interior.ColorIndex = FolderBackgroundColorIndex(lenPhotoCommon) ' communication message
+                                .activesheet.cells(lngTitle, intCol).Interior.ColorIndex = FolderBackgroundColorIndex(12) ' communication message
                             Case Is = "CommunicationBody"
-                                .activesheet.cells(lngTitle, intCol).Interior.ColorIndex = FolderBackgroundColorIndex(lenCalendar) ' communication body
+                                .activesheet.cells(lngTitle, intCol).Interior.ColorIndex = FolderBackgroundColorIndex(11) ' communication body
                             Case Is = "ContactCommon"
                                 .activesheet.cells(lngTitle, intCol).Interior.ColorIndex = FolderBackgroundColorIndex(10)
                             Case Is = "ContactLessCommon"

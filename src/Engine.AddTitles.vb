@@ -47,8 +47,8 @@ Partial Public Class Engine
         ' blank cell instead of 00 Jan 1900. These fixed date columns use a four-digit year,
         ' unlike the two-digit year used in the metadata groups.
         AddTitle(0, 10, "Created", xlCentre, "dd mmm yyyy hh:mm;;", FontName, FontSize, "Standard")
-        AddTitle(0, lenPhotoCommon, "Last Accessed", xlCentre, "dd mmm yyyy hh:mm;;", FontName, FontSize, "Standard")
-        AddTitle(0, lenCalendar, "Last Written", xlCentre, "dd mmm yyyy hh:mm;;", FontName, FontSize, "Standard")
+        AddTitle(0, 12, "Last Accessed", xlCentre, "dd mmm yyyy hh:mm;;", FontName, FontSize, "Standard")
+        AddTitle(0, 11, "Last Written", xlCentre, "dd mmm yyyy hh:mm;;", FontName, FontSize, "Standard")
         AddTitle(0, 13, "Folder", xlCentre, "#,##0", FontName, FontSize, "Standard")
         ' The two gates in the standard group are independent. Kind Text and Perceived Type at
         ' offsets 0 and 1 depend only on lenStandardCommon, while the block below depends only on

@@ -70,8 +70,8 @@ Partial Public Class Engine
             CurrentPath = My.Resources.FP.Formattingspreadsheet & " - 03/14"
             RaiseEvent ProgressChanged(Me)
 
-            ' Only the data rows below the heading row get the photo row height.
-            .Rows(lngTitle + 1 & ":" & lngRowActual).RowHeight = lenPhotoCommon
+            ' Only the data rows below the heading row get this row height.
+            .Rows(lngTitle + 1 & ":" & lngRowActual).RowHeight = 12
             With .range("A" & lngTitle & ":" & strstartstart & lngRowActual)
                 .Activate()
                 ' get rid of the default lines and add colorindex and weight
@@ -94,8 +94,8 @@ Partial Public Class Engine
             End With
             With .rows(1) : .HorizontalAlignment = xlLeft : .VerticalAlignment = xlTop : .Font.Bold = True : .RowHeight = 42.75 : End With
             .activesheet.cells(1, 6).HorizontalAlignment = xlRight
-            .activesheet.cells(1, 6).Font.Size = lenRecordedTV
-            .activesheet.cells(1, 7).Font.Size = lenRecordedTV
+            .activesheet.cells(1, 6).Font.Size = 16
+            .activesheet.cells(1, 7).Font.Size = 16
             '==================================================================================================================
             '===============  Populate Column C ========  
             CurrentPath = My.Resources.FP.Formattingspreadsheet & " - 05.1/14"

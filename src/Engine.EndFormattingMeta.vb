@@ -51,8 +51,8 @@ Finish:
 
                                 End With
                             End If
-                        Case 0.6 To lenPhotoCommon
-                            .activesheet.columns(I).columnwidth = lenPhotoCommon
+                        Case 0.6 To 12
+                            .activesheet.columns(I).columnwidth = 12
 
 
                     End Select

@@ -26,13 +26,13 @@ Partial Public Class Engine
         blnTheEnd = True
 
         '* Metadata on output spreadsheet!
-        xlApp.sheets(2).cells(lenCalendar, 2) = Time.ToString
+        xlApp.sheets(2).cells(11, 2) = Time.ToString
         CurrentPath = My.Resources.FP.CataloguingcompletedPleasesavetheExcelworkbook
         RaiseEvent ProgressChanged(Me)
         xlApp.sheets(2).cells(9, 2) = Me.FileCount
         xlApp.sheets(2).cells(10, 2) = Me.FolderCount
         ' For example, 3.46 becomes Int(35.1)/10 = 3.5.
-        xlApp.sheets(2).cells(lenPhotoCommon, 2) = Int(10 * FileRate + 0.5) / 10 ' 1 d.p.
+        xlApp.sheets(2).cells(12, 2) = Int(10 * FileRate + 0.5) / 10 ' 1 d.p.
         xlApp.Sheets(2).Columns("B:B").EntireColumn.AutoFit()
         xlApp.WindowState = &HFFFFEFD7 'xlMaximised = -4137, Final is Maximised form
         xlApp.Visible = True 'at start of Run button pressed and now at end: also note there must be a condition to make False

@@ -10,12 +10,12 @@ Partial Public Class Engine
         If att = 0 Then
             Return "-"
         Else
-            ' Masks 1, 2, 4, 16, 32, 1024 (16*64) and 2048 (16*128) give letters in this fixed
+            ' Masks 1, 2, 4, 16, 32, 1024 and 2048 give letters in this fixed
             ' order. For example, 33 gives "RA", and 128 gives "".
             Return AttLet(att, 1, "R") & _
             AttLet(att, 2, "H") & AttLet(att, 4, "S") & _
-            AttLet(att, lenRecordedTV, "D") & AttLet(att, lenMedia, "A") & AttLet(att, lenRecordedTV * 64, "L") & _
-            AttLet(att, lenRecordedTV * 128, "Z")
+            AttLet(att, 16, "D") & AttLet(att, 32, "A") & AttLet(att, 1024, "L") & _
+            AttLet(att, 2048, "Z")
         End If
     End Function
 
