@@ -41,7 +41,7 @@ Partial Public Class Engine
                 .Font.Bold = True                           ' Make the heading bold.
                 .Font.Size = HeadingsFontSize
                 .WrapText = True
-                .VerticalAlignment = -4108
+                .VerticalAlignment = xlCentre
             End With
 
             '  Deal with each sheet individually, as regards formatting.
@@ -110,7 +110,7 @@ Partial Public Class Engine
             ' In Excel's colour order this value is blue, and underline style 2 is a single
             ' underline.
             .activesheet.Cells(lngTitle + 1, 3).font.color = 16711680
-            .activesheet.Cells(lngTitle + 1, 3).font.underline = 2
+            .activesheet.Cells(lngTitle + 1, 3).font.underline = xlUnderlineStyleSingle
 
             CurrentPath = My.Resources.FP.Formattingspreadsheet & " - 05.2/14"
             RaiseEvent ProgressChanged(Me)
@@ -123,7 +123,7 @@ Partial Public Class Engine
             RaiseEvent ProgressChanged(Me)
             .activesheet.Cells(lngTitle + 1, 13).Formula = "=iferror(hyperlink(substitute(g$1 & substitute(g" & lngTitle + 1 & ","":"",""%3A""),""#"",""%23""),""" & My.Resources.FP.Open & """),"""")"
             .activesheet.Cells(lngTitle + 1, 13).font.color = 16711680
-            .activesheet.Cells(lngTitle + 1, 13).font.underline = 2
+            .activesheet.Cells(lngTitle + 1, 13).font.underline = xlUnderlineStyleSingle
 
             CurrentPath = My.Resources.FP.Formattingspreadsheet & " - 05.4/14"
             RaiseEvent ProgressChanged(Me)
@@ -136,7 +136,7 @@ Partial Public Class Engine
                 ' the prefix in row 1 of this column followed by the previous column's value.
                 .activesheet.Cells(lngTitle + 1, startPhotoGPS + 7 + startMeta).Formula = "=IF(" & ColumnABC(startPhotoGPS + 7 + startMeta - 1) & (lngTitle + 1) & "=""" & """,""""" & "," & "HYPERLINK(" & ColumnABC(startPhotoGPS + 7 + startMeta) & "$1" & "&" & ColumnABC(startPhotoGPS + 7 + startMeta - 1) & (lngTitle + 1) & "," & """" & My.Resources.FP.Open & """" & "))"
                 .activesheet.Cells(lngTitle + 1, startPhotoGPS + 7 + startMeta).font.color = 16711680
-                .activesheet.Cells(lngTitle + 1, startPhotoGPS + 7 + startMeta).font.underline = 2
+                .activesheet.Cells(lngTitle + 1, startPhotoGPS + 7 + startMeta).font.underline = xlUnderlineStyleSingle
                 CurrentPath = My.Resources.FP.Formattingspreadsheet & " - 05.6/14"
                 RaiseEvent ProgressChanged(Me)
                 .activesheet.range(.cells(lngTitle + 1, startPhotoGPS + 7 + startMeta), .cells(lngRowActual, startPhotoGPS + 7 + startMeta)).filldown()
@@ -162,9 +162,9 @@ Partial Public Class Engine
                 OutlineCharacter7(Rw) = OutlineCharacter7(Rw) & c & ":" & c
                 Debug.Print(OutlineCharacter7(Rw))
 
-                ' Once a level's list grows past ToAddMaxRows characters, it is highlighted and
+                ' Once a level's list grows past 200 characters, it is highlighted and
                 ' cleared. This keeps each range address passed to HighlightRows short.
-                If Len(OutlineCharacter7(Rw)) > ToAddMaxRows Then
+                If Len(OutlineCharacter7(Rw)) > 200 Then
                     HighlightRows(OutlineCharacter7(Rw), Rw)
                     OutlineCharacter7(Rw) = ""
                 End If

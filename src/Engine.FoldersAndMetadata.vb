@@ -202,7 +202,7 @@ Partial Public Class Engine
 
             ' Sizes above the Int32 maximum go to ToAddLong. For example, 3,221,225,472 bytes is
             ' stored there and ToAddLongUsed is set.
-            If lngFileSize > 2147483647 Then
+            If lngFileSize > Integer.MaxValue Then
                 ToAddLong(intAddNum, 0) = lngFileSize
                 ToAddLongUsed = True
             Else

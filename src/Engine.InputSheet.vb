@@ -34,7 +34,7 @@ Partial Public Class Engine
         ' For example, 3.46 becomes Int(35.1)/10 = 3.5.
         xlApp.sheets(2).cells(12, 2) = Int(10 * FileRate + 0.5) / 10 ' 1 d.p.
         xlApp.Sheets(2).Columns("B:B").EntireColumn.AutoFit()
-        xlApp.WindowState = &HFFFFEFD7 'xlMaximised = -4137, Final is Maximised form
+        xlApp.WindowState = -4137 'xlMaximised, Final is Maximised form
         xlApp.Visible = True 'at start of Run button pressed and now at end: also note there must be a condition to make False
         xlApp.Application.Dialogs(5).Show() 'xlDialogSaveAs = 5
     End Sub
@@ -58,7 +58,7 @@ Partial Public Class Engine
         If isHeading Then
             xlApp.sheets(2).rows(lngRowActual).Interior.Color = &HF0B000 'RGB(0, 176, 240)
             xlApp.sheets(2).cells(lngRowActual, 1).font.bold = True
-            xlApp.sheets(2).cells(lngRowActual, 1).font.underline = 2 'xlUnderlineStyleSingle
+            xlApp.sheets(2).cells(lngRowActual, 1).font.underline = xlUnderlineStyleSingle
             lngRowActual += 1
         Else
             If strValue Then

@@ -41,9 +41,9 @@ Partial Public Class Engine
         If blnImport = True Then
             ' Arrays are zero-based, so intAddNum+1 rows cover indices 0 to intAddNum. Column
             ' counts equal the second upper bound plus one.
-            xlApp.range("A" & lngRowActual).resize(intAddNum + 1, 7).value = ToAddString
-            xlApp.range("H" & lngRowActual).resize(intAddNum + 1, 2).value = ToAddInt
-            xlApp.range("J" & lngRowActual).resize(intAddNum + 1, 3).value = ToAddDates
+            xlApp.range("A" & lngRowActual).resize(intAddNum + 1, ToAddStringMaxCols + 1).value = ToAddString
+            xlApp.range("H" & lngRowActual).resize(intAddNum + 1, ToAddIntMaxCols + 1).value = ToAddInt
+            xlApp.range("J" & lngRowActual).resize(intAddNum + 1, ToAddDatesMaxCols + 1).value = ToAddDates
             xlApp.range("N" & lngRowActual).resize(intAddNum + 1, ToAddMetaDataStringMaxCols + 1).value = ToAddMetadataString
             If ToAddLongUsed = True Then
                 For intTemp = 1 To ToAddMaxRows
@@ -52,7 +52,7 @@ Partial Public Class Engine
                     If Not ToAddLong(intTemp, 0) = Nothing Then xlApp.range("H" & _
                     CStr(lngRowActual + intTemp)).value = ToAddLong(intTemp, 0)
                 Next
-                ReDim ToAddLong(ToAddMaxRows, 0)
+                ReDim ToAddLong(ToAddMaxRows, ToAddLongMaxCols)
                 ToAddLongUsed = False
             End If
             ' Advance the row before intAddNum is reset to zero.
@@ -60,12 +60,12 @@ Partial Public Class Engine
             intAddNum = 0
             UpdateForm()
             ' ReDim empties the buffers for the next batch.
-            ReDim ToAddString(ToAddMaxRows, 6)
-            ReDim ToAddDates(ToAddMaxRows, 2)
-            ReDim ToAddInt(ToAddMaxRows, 1)
+            ReDim ToAddString(ToAddMaxRows, ToAddStringMaxCols)
+            ReDim ToAddDates(ToAddMaxRows, ToAddDatesMaxCols)
+            ReDim ToAddInt(ToAddMaxRows, ToAddIntMaxCols)
             ReDim ToAddMetadataString(ToAddMaxRows, ToAddMetaDataStringMaxCols)
-            ReDim ToAddMetadataDates(ToAddMaxRows, 2)
-            ReDim ToAddMetadataInt(ToAddMaxRows, 1)
+            ReDim ToAddMetadataDates(ToAddMaxRows, ToAddMetaDataDatesMaxCols)
+            ReDim ToAddMetadataInt(ToAddMaxRows, ToAddMetaDataIntMaxCols)
         Else
             timTime2 = Now
             timResult = timTime2 - timTime3

@@ -43,22 +43,22 @@ Partial Public Class Engine
 
         If chkStandard() Then
             AddStart(StandardCommon, startStandardCommon, lenStandardCommon)
-            AddStart(StandardAuthors, startStandardAuthors, 1)
-            AddStart(StandardCategories, startStandardCategories, 1)
+            AddStart(StandardAuthors, startStandardAuthors, lenStandardAuthors)
+            AddStart(StandardCategories, startStandardCategories, lenStandardCategories)
 
-            AddStart(StandardComments, startStandardComments, 1)
+            AddStart(StandardComments, startStandardComments, lenStandardComments)
 
-            AddStart(StandardTags, startStandardTags, 1)
+            AddStart(StandardTags, startStandardTags, lenStandardTags)
 
-            AddStart(StandardLessCommon, startStandardLessCommon, 2)
+            AddStart(StandardLessCommon, startStandardLessCommon, lenStandardLessCommon)
         Else
             lenStandardCommon = 2
             startstart = lenStandardCommon
         End If
 
         If chkDocument() Then
-            AddStart(DocumentCommon, startDocumentCommon, 10)
-            AddStart(DocumentLessCommon, startDocumentLessCommon, 15)
+            AddStart(DocumentCommon, startDocumentCommon, lenDocumentCommon)
+            AddStart(DocumentLessCommon, startDocumentLessCommon, lenDocumentLessCommon)
         End If
         If chkPhoto() Then
             AddStart(PhotoCommon, startPhotoCommon, lenPhotoCommon)
@@ -68,25 +68,25 @@ Partial Public Class Engine
             AddStart(PhotoGPS, startPhotoGPS, lenPhotoGPS)
 
         End If
-        AddStart(Image, startImage, 14)
+        AddStart(Image, startImage, lenImage)
 
         AddStart(Media, startMedia, lenMedia)
-        AddStart(Audio, startAudio, 10)
+        AddStart(Audio, startAudio, lenAudio)
         AddStart(Music, startMusic, lenMusic)
 
-        AddStart(Video, startVideo, 14)
+        AddStart(Video, startVideo, lenVideo)
         AddStart(RecordedTV, startRecordedTV, lenRecordedTV)
 
-        AddStart(Outlook, startOutlook, 5)
+        AddStart(Outlook, startOutlook, lenOutlook)
         AddStart(Communication, startCommunication, lenCommunication)
         AddStart(Calendar, startCalendar, lenCalendar)
-        AddStart(JournalNote, startJournal, 5)
+        AddStart(JournalNote, startJournal, lenJournal)
         ' One JournalNote flag drives both the journal and the note columns.
-        AddStart(JournalNote, startNote, 5)
-        AddStart(Task, startTask, 15)
+        AddStart(JournalNote, startNote, lenNote)
+        AddStart(Task, startTask, lenTask)
         AddStart(ContactCommon, startContactCommon, lenContactCommon)
         AddStart(ContactLessCommon, startContactLessCommon, lenContactLessCommon)
-        AddStart(EmailCommon, startEmailCommon, 8)
+        AddStart(EmailCommon, startEmailCommon, lenEmailCommon)
         AddStart(EmailLessCommon, startEmailLessCommon, lenEmailLessCommon)
 
         ' Snapshot taken before CommunicationBody is added, so strstartstart2 names the last
@@ -112,7 +112,7 @@ Partial Public Class Engine
         ' The array is sized from startstart before the 2-to-0 reset and the startMeta offset
         ' below, so its column count is relative to the metadata block, not a sheet column.
         ToAddMetaDataStringMaxCols = CInt(startstart - 0)
-        ReDim ToAddMetadataString(200, ToAddMetaDataStringMaxCols)
+        ReDim ToAddMetadataString(ToAddMaxRows, ToAddMetaDataStringMaxCols)
 
 
         ' Same reset and offset as for startstart2, now applied to the full width including the
@@ -328,22 +328,22 @@ Partial Public Class Engine
                         ' whose B cell is not empty.
                         .Add(Type:=2, Formula1:="=$B1<>""""")
                     End With
-                    With .Sheets(2).Columns("A:B").FormatConditions(2).Borders(-4131) 'worksheets 
+                    With .Sheets(2).Columns("A:B").FormatConditions(2).Borders(xlLeft) 'worksheets 
                         .LineStyle = 1
                     End With
-                    With .Sheets(2).Columns("A:B").FormatConditions(2).Borders(-4131) 'worksheets 
+                    With .Sheets(2).Columns("A:B").FormatConditions(2).Borders(xlLeft) 'worksheets 
                         .Weight = 2
                     End With
-                    With .Sheets(2).Columns("A:B").FormatConditions(2).Borders(-4152) 'worksheets 
+                    With .Sheets(2).Columns("A:B").FormatConditions(2).Borders(xlRight) 'worksheets 
                         .LineStyle = 1
                     End With
-                    With .Sheets(2).Columns("A:B").FormatConditions(2).Borders(-4152) 'worksheets 
+                    With .Sheets(2).Columns("A:B").FormatConditions(2).Borders(xlRight) 'worksheets 
                         .Weight = 2
                     End With
-                    With .Sheets(2).Columns("A:B").FormatConditions(2).Borders(-4160) 'worksheets 
+                    With .Sheets(2).Columns("A:B").FormatConditions(2).Borders(xlTop) 'worksheets 
                         .LineStyle = 1
                     End With
-                    With .Sheets(2).Columns("A:B").FormatConditions(2).Borders(-4160) 'worksheets 
+                    With .Sheets(2).Columns("A:B").FormatConditions(2).Borders(xlTop) 'worksheets 
                         .Weight = 2
                     End With
                     With .Sheets(2).Columns("A:B").FormatConditions(2).Borders(-4107) 'worksheets 
@@ -357,7 +357,7 @@ Partial Public Class Engine
                     End With
 
                     With .Sheets(2).Columns("B:B") 'worksheets 
-                        .HorizontalAlignment = -4108
+                        .HorizontalAlignment = xlCentre
                     End With
 
                     .activeSheet.cells(1, 1) = My.Resources.FP.CataloguingPleaseWait
