@@ -53,14 +53,14 @@ Partial Public Class Engine
         ' The two gates in the standard group are independent. Kind Text and Perceived Type at
         ' offsets 0 and 1 depend only on lenStandardCommon, while the block below depends only on
         ' chkStandard(). Either part can appear without the other.
-        If lenStandardCommon > 0 And True Then
+        If lenStandardCommon > 0 Then
             AddTitle(startMeta, startStandardCommon + 0, "Kind Text", xlCentre, "0", FontName, FontSize, "System")
             AddTitle(startMeta, startStandardCommon + 1, "Perceived Type", xlCentre, "0", FontName, FontSize, "System")
         End If
         ' Offsets 2 to 8 are relative to startStandardCommon. Authors, Categories, Comments and
         ' Keywords go to their own start variables instead, so their columns follow those
         ' variables and do not move if startStandardCommon changes.
-        If chkStandard() And True Then
+        If chkStandard() Then
             AddTitle(startMeta, startStandardCommon + 2, "Date Accessed", xlCentre, "dd mmm yyyy hh:mm;;", FontName, FontSize, "System")
             AddTitle(startMeta, startStandardCommon + 3, "Date Created", xlCentre, "dd mmm yyyy hh:mm;;", FontName, FontSize, "System")
             AddTitle(startMeta, startStandardCommon + 4, "Date Modified", xlCentre, "dd mmm yyyy hh:mm;;", FontName, FontSize, "System")

@@ -224,7 +224,7 @@ Partial Public Class Engine
             If HasGPS Then xlApp.activesheet.cells(1, startPhotoGPS + 7 + startMeta).Value = "http://maps.google.com/?q="
 
             ' The filter is placed on the heading row, so it covers the data below it.
-            .Range("" & lngTitle & ":" & lngTitle).Select()
+            .Range(lngTitle & ":" & lngTitle).Select()
             .Selection.AutoFilter()
             .ScreenUpdating = True
             .ActiveWindow.Zoom = 85

@@ -85,7 +85,7 @@ Partial Public Class Engine
                 ' A bare drive such as "C:" gets a "\" so the drive root is listed, not that
                 ' drive's current directory.
                 For Each foundFile As String In My.Computer.FileSystem.GetFiles( _
-                    strFolder & IIf(InStr(CStr(strFolder), "\") = 0, "\", ""))
+                    strFolder & IIf(InStr(strFolder, "\") = 0, "\", ""))
 
                     strFiles(lngFileCounter) = foundFile
                     lngFileCounter += 1
@@ -139,7 +139,7 @@ Partial Public Class Engine
             ' grouped. File rows sit one indent step deeper than their folder.
             If lngRowFolder <> lngRowVirtual Then
 
-                .Rows(lngRowFolder + 0 & ":" & lngRowVirtual - 1).Group
+                .Rows(lngRowFolder & ":" & lngRowVirtual - 1).Group
                 .range(.Cells(lngRowFolder, 2), .Cells(lngRowVirtual, 2)). _
                     IndentLevel = intIndent * 2 + 2
             End If
@@ -148,14 +148,14 @@ Partial Public Class Engine
         ShouldIUpdateForm()
         If blnAccess Then
             lngFileCount = My.Computer.FileSystem.GetDirectories( _
-                strFolder & IIf(InStr(CStr(strFolder), "\") = 0, "\", "")).Count
+                strFolder & IIf(InStr(strFolder, "\") = 0, "\", "")).Count
 
             ' Local array, not the strFiles field, because each recursive HandleFolder call
             ' refills that field and would overwrite this subfolder list.
             Dim strFiles(lngFileCount)
             lngFileCounter = 1
 
-            For Each foundFile As String In My.Computer.FileSystem.GetDirectories(strFolder & IIf(InStr(CStr(strFolder), "\") = 0, "\", ""))
+            For Each foundFile As String In My.Computer.FileSystem.GetDirectories(strFolder & IIf(InStr(strFolder, "\") = 0, "\", ""))
                 strFiles(lngFileCounter) = foundFile
                 lngFileCounter += 1
             Next
@@ -171,7 +171,7 @@ Partial Public Class Engine
         ' A depth-1 folder's whole subtree, from the row saved when intIndent < 2, becomes one
         ' outline group. Deeper folders never move that start row.
         If intIndent = 1 And lngRowVirtual <> lngRowFolderIndentFrom Then
-            xlApp.Rows(lngRowFolderIndentFrom + 0 & ":" & lngRowVirtual - 1).Group
+            xlApp.Rows(lngRowFolderIndentFrom & ":" & lngRowVirtual - 1).Group
             lngRowFolder = 0
         End If
         If intIndent = 1 And lngRowFolder <> lngRowActual Then
@@ -215,8 +215,7 @@ Partial Public Class Engine
             ToAddDates(intAddNum, 1) = fiCurrentFile.LastWriteTime
             ToAddDates(intAddNum, 2) = fiCurrentFile.LastAccessTime
             ToAddString(intAddNum, 3) = fiCurrentFile.Extension
-            Dim strOutPut As String = ConvertAttributes(fiCurrentFile.Attributes)
-            ToAddString(intAddNum, 4) = strOutPut
+            ToAddString(intAddNum, 4) = ConvertAttributes(fiCurrentFile.Attributes)
 
         Catch ex As Exception
             ' Any failure ends here, not only a long path. The row then gets -1 for size and
@@ -254,7 +253,7 @@ Partial Public Class Engine
     ''' </summary>
     Public Function AccessFiles(ByVal strFolder) As Boolean
         Try
-            System.IO.Directory.GetFileSystemEntries(strFolder & IIf(InStr(CStr(strFolder), "\") = 0, "\", ""))
+            System.IO.Directory.GetFileSystemEntries(strFolder & IIf(InStr(strFolder, "\") = 0, "\", ""))
             Return True
         Catch ex As Exception
             Return False

@@ -10,8 +10,6 @@ Partial Public Class Engine
     Public Sub ImportHeading(ByVal strHeading As Object, myText As Object, Optional ByVal myText2 As Object = "")
         ' Errors are suppressed, so a missing heading or value leaves the entry unchanged.
         On Error Resume Next
-        Dim myString As String
-        myString = ""
         ' Values equal to the numerator or denominator text count as empty, so the fallback is
         ' used.
         If myText <> "" And myText <> strNumerator And myText <> strDenominator Then FPD(strHeading) = myText Else If myText2 <> "" Then FPD(strHeading) = myText2

@@ -111,7 +111,7 @@ Partial Public Class Engine
 
         ' The array is sized from startstart before the 2-to-0 reset and the startMeta offset
         ' below, so its column count is relative to the metadata block, not a sheet column.
-        ToAddMetaDataStringMaxCols = CInt(startstart - 0)
+        ToAddMetaDataStringMaxCols = startstart
         ReDim ToAddMetadataString(ToAddMaxRows, ToAddMetaDataStringMaxCols)
 
 

@@ -262,18 +262,17 @@ Partial Public Class Engine
 #Region "Folder and File Level"
 
     Private Function getAppParentFolder() As String
-        Dim curDir = System.Reflection.Assembly.GetExecutingAssembly().Location
+        Dim assemblyPath = System.Reflection.Assembly.GetExecutingAssembly().Location
         ' One level above the folder holding the executing assembly: with the assembly in
         ' C:\App\bin, this returns C:\App.
-        Dim upFolder = System.IO.Directory.GetParent(System.IO.Path.GetDirectoryName(curDir)).ToString()
-        Return upFolder
+        Return System.IO.Directory.GetParent(System.IO.Path.GetDirectoryName(assemblyPath)).ToString()
     End Function
 
     Public Sub AddStart(ByVal blnCondition As Object, ByRef intstart As Object, ByVal intLength As Object)
-        ' Boolean And True leaves the value unchanged, so only an enabled group reserves columns.
+        ' Only an enabled group reserves columns.
         ' Enabled groups get back-to-back blocks: DocumentCommon (10) then Audio (10) get starts 0
         ' and 10, leaving startstart at 20.
-        If blnCondition And True Then
+        If blnCondition Then
             ' The offset is written back through the ByRef Object parameter to the caller's start
             ' field.
             intstart = startstart
