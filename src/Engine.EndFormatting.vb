@@ -2,9 +2,9 @@ Partial Public Class Engine
 
     Public Sub EndFormatting()
 
-        Dim OutlineCharacter7() As String
-        Dim c As Integer
-        Dim Rw As Integer
+        Dim strIndentRows() As String
+        Dim intRow As Integer
+        Dim intIndent As Integer
         Dim aColumn As Object
 
         ' CurrentPath carries the step text that ProgressChanged reports.
@@ -146,7 +146,7 @@ Partial Public Class Engine
             CurrentPath = My.Resources.FP.Formattingspreadsheet & " - 06/14"
             RaiseEvent ProgressChanged(Me)
             ' Slots 0 to lngmaxIndent each hold the pending row list for one indent level.
-            ReDim OutlineCharacter7(lngmaxIndent)                          '  Set up a counting system...
+            ReDim strIndentRows(lngmaxIndent)                          '  Set up a counting system...
             '==================================================================================================================  
 
             CurrentPath = My.Resources.FP.Formattingspreadsheet & " - 07/14"
@@ -155,28 +155,28 @@ Partial Public Class Engine
             ' level. The rows are collected per level as a list such as "5:5,9:9" so each level
             ' can be highlighted in a few calls.
             For I = 1 To lngDirectories
-                Rw = RowsToHighlight(I, 2)
-                c = RowsToHighlight(I, 1)
+                intIndent = RowsToHighlight(I, 2)
+                intRow = RowsToHighlight(I, 1)
                 ' The separator goes only between entries, so a list never starts with one.
-                If OutlineCharacter7(Rw) <> "" Then OutlineCharacter7(Rw) = OutlineCharacter7(Rw) & strExcelListSeparator
-                OutlineCharacter7(Rw) = OutlineCharacter7(Rw) & c & ":" & c
-                Debug.Print(OutlineCharacter7(Rw))
+                If strIndentRows(intIndent) <> "" Then strIndentRows(intIndent) = strIndentRows(intIndent) & strExcelListSeparator
+                strIndentRows(intIndent) = strIndentRows(intIndent) & intRow & ":" & intRow
+                Debug.Print(strIndentRows(intIndent))
 
                 ' Once a level's list grows past 200 characters, it is highlighted and
                 ' cleared. This keeps each range address passed to HighlightRows short.
-                If Len(OutlineCharacter7(Rw)) > 200 Then
-                    HighlightRows(OutlineCharacter7(Rw), Rw)
-                    OutlineCharacter7(Rw) = ""
+                If Len(strIndentRows(intIndent)) > 200 Then
+                    HighlightRows(strIndentRows(intIndent), intIndent)
+                    strIndentRows(intIndent) = ""
                 End If
             Next
 
             CurrentPath = My.Resources.FP.Formattingspreadsheet & " - 08/14"
             RaiseEvent ProgressChanged(Me)
             '       HighLight any that reamain unhighlighted.
-            For Rw = 0 To lngmaxIndent
-                If Len(OutlineCharacter7(Rw)) > 0 Then
-                    HighlightRows(OutlineCharacter7(Rw), Rw)
-                    OutlineCharacter7(Rw) = ""
+            For intIndent = 0 To lngmaxIndent
+                If Len(strIndentRows(intIndent)) > 0 Then
+                    HighlightRows(strIndentRows(intIndent), intIndent)
+                    strIndentRows(intIndent) = ""
                 End If
             Next
             .DisplayAlerts = False

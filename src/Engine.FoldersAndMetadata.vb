@@ -152,19 +152,19 @@ Partial Public Class Engine
 
             ' Local array, not the strFiles field, because each recursive HandleFolder call
             ' refills that field and would overwrite this subfolder list.
-            Dim strFiles(lngFileCount)
+            Dim strFolders(lngFileCount)
             lngFileCounter = 1
 
-            For Each foundFile As String In My.Computer.FileSystem.GetDirectories(strFolder & IIf(InStr(strFolder, "\") = 0, "\", ""))
-                strFiles(lngFileCounter) = foundFile
+            For Each foundFolder As String In My.Computer.FileSystem.GetDirectories(strFolder & IIf(InStr(strFolder, "\") = 0, "\", ""))
+                strFolders(lngFileCounter) = foundFolder
                 lngFileCounter += 1
             Next
-            Array.Sort(strFiles)
+            Array.Sort(strFolders)
 
             ' The loop bound is read once, so recursive calls that change lngFileCount do not
             ' shorten or extend this loop.
             For intFile = 1 To lngFileCount
-                HandleFolder(strFiles(intFile), intIndent + 1)
+                HandleFolder(strFolders(intFile), intIndent + 1)
                 If myShouldCancel Then Exit For
             Next
         End If
@@ -182,8 +182,8 @@ Partial Public Class Engine
 
     Public Sub ShouldIUpdateForm()
 
-        timTime2 = Now
-        timResult = timTime2 - timTime3
+        timNow = Now
+        timResult = timNow - timLastUpdate
         ' Compares only the seconds component of the elapsed time.
         If timResult.Duration.Seconds > 1 Then
             UpdateForm()

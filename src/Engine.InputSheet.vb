@@ -49,10 +49,10 @@ Partial Public Class Engine
     End Sub
 
 
-    Public Sub AddSheet2(ByVal strName As String, ByVal strValue As Boolean, Optional ByVal isHeading As Boolean = False)
+    Public Sub AddSheet2(ByVal strName As String, ByVal blnValue As Boolean, Optional ByVal isHeading As Boolean = False)
 
         ' A heading leaves the current row blank, writes at the next row, then skips one more, so
-        ' it gets a blank row above and below; strValue is ignored for headings.
+        ' it gets a blank row above and below; blnValue is ignored for headings.
         If isHeading Then lngRowActual += 1
         xlApp.sheets(2).cells(lngRowActual, 1) = strName
         If isHeading Then
@@ -61,7 +61,7 @@ Partial Public Class Engine
             xlApp.sheets(2).cells(lngRowActual, 1).font.underline = xlUnderlineStyleSingle
             lngRowActual += 1
         Else
-            If strValue Then
+            If blnValue Then
                 xlApp.sheets(2).cells(lngRowActual, 2) = My.Resources.FP.Yes
             Else
                 xlApp.sheets(2).cells(lngRowActual, 2) = My.Resources.FP.No
@@ -78,14 +78,14 @@ Partial Public Class Engine
     ''' <summary>
     ''' Handles 1 to 702 (ZZ) only; no three-letter columns are built.
     ''' </summary>
-    Public Function ColumnABC(ByVal intString As Long) 'Converts integer to Excel type Column (A, Y, [A,F]BC)
-        Select Case intString
+    Public Function ColumnABC(ByVal lngColumn As Long) 'Converts integer to Excel type Column (A, Y, [A,F]BC)
+        Select Case lngColumn
             Case 1 To 26
-                Return Chr(64 + intString)
+                Return Chr(64 + lngColumn)
             Case Else
                 ' Two letters: 27 gives Int(26/26)=1 for "A" and 26 Mod 26=0 for "A", so "AA"; 52
                 ' gives "AZ".
-                Return Chr(64 + Int((intString - 1) / 26)) & Chr(65 + ((intString - 1) Mod 26)) '2014-5-13 As end letter must range across 1/6 to 6/6 and not 0/5 to 5/5
+                Return Chr(64 + Int((lngColumn - 1) / 26)) & Chr(65 + ((lngColumn - 1) Mod 26)) '2014-5-13 As end letter must range across 1/6 to 6/6 and not 0/5 to 5/5
         End Select
     End Function
 

@@ -8,12 +8,12 @@ Imports Microsoft.WindowsAPICodePack.Shell.PropertySystem
 Partial Public Class Engine
 
 
-    Public Function ListRecipients(ByVal myRecipients)
+    Public Function ListRecipients(ByVal oMessage)
         ' A failing property read skips only that statement; the loop continues.
         On Error Resume Next
         Dim myList As String, myMailItem As Object
         myList = ""
-        For Each myMailItem In myRecipients.Recipients
+        For Each myMailItem In oMessage.Recipients
 
             If myList <> "" Then myList = myList & "; "
             myList = myList & myMailItem.DisplayName & " [" & myMailItem.SmtpAddress & "]"

@@ -67,8 +67,8 @@ Partial Public Class Engine
             ReDim ToAddMetadataDates(ToAddMaxRows, ToAddMetaDataDatesMaxCols)
             ReDim ToAddMetadataInt(ToAddMaxRows, ToAddMetaDataIntMaxCols)
         Else
-            timTime2 = Now
-            timResult = timTime2 - timTime3
+            timNow = Now
+            timResult = timNow - timLastUpdate
             ' Refresh only when the seconds part of the time since the last UpdateForm exceeds 1.
             If timResult.Duration().Seconds > 1 Then
                 UpdateForm()
@@ -79,8 +79,8 @@ Partial Public Class Engine
     Public Sub UpdateForm()
         FileCount = lngRowVirtual - lngTitle - lngFolderCount + FileCountOffset
         FolderCount = lngFolderCount
-        timTime2 = Now
-        timResult = timTime2 - timTime
+        timNow = Now
+        timResult = timNow - timStart
         Time = timResult
         ' Skip the rate when no time has elapsed, so there is no division by zero.
         If timResult.Duration().TotalSeconds = 0 Then GoTo LetContinue
@@ -90,7 +90,7 @@ Partial Public Class Engine
         If answercalc > 99.5 Then FileRate = Int(answercalc + 0.5) Else FileRate = Int(answercalc * 10 + 0.5) / 10
 LetContinue:
         ' Restarts the refresh throttle used in NextLine.
-        timTime3 = Now
+        timLastUpdate = Now
         On Error GoTo 0 'On error not working here, because most likely will be run by another thread
         RaiseEvent ProgressChanged(Me)
     End Sub

@@ -175,12 +175,12 @@ Partial Public Class Engine
 
         Try
             xlApp = CreateObject("Excel.Application")
-            Dim versSheetName As Object = xlApp.version
+            Dim xlVersion As Object = xlApp.version
 
             ' Versions up to 11.0 use the old grid of 65,536 rows and 256 columns. Both row limits
             ' stay about 200 rows below the grid maximum, and the 255 check keeps the catalogue
             ' inside 256 columns.
-            If versSheetName <> "7.0" And versSheetName <> "8.0" And versSheetName <> "9.0" And versSheetName <> "10.0" And versSheetName <> "11.0" Then
+            If xlVersion <> "7.0" And xlVersion <> "8.0" And xlVersion <> "9.0" And xlVersion <> "10.0" And xlVersion <> "11.0" Then
 
                 lngMaximumRows = 1048370
             Else
@@ -388,8 +388,8 @@ Partial Public Class Engine
                     ' custom path in B5.
                     .cells(1, 7) = "=IF(F1=Input!A3,Input!B3,IF(F1=Input!A4,Input!B4,Input!B5))"
 
-                    timTime = Now()
-                    timTime3 = Now()
+                    timStart = Now()
+                    timLastUpdate = Now()
                     timTime4 = Now()
 
                     timer.Interval = 500

@@ -74,7 +74,7 @@ Partial Public Class Engine
     Private strExcelListSeparator As String
     Private blnAccess As Boolean
     Private lngmaxIndent As Long
-    Private timTime, timTime2, timTime3, timTime4 As Date
+    Private timStart, timNow, timLastUpdate, timTime4 As Date
     Dim timResult As TimeSpan = New TimeSpan
     Private blnIsRoot As Boolean
     Private MetaDataFile As Microsoft.WindowsAPICodePack.Shell.ShellObject, MetaDataFile2, MetaDataFile3, objMetaData As Object
