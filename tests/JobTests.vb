@@ -35,7 +35,7 @@ Public Class JobTests
     End Function
 
     <Fact>
-    Public Sub Job1_NoFolderGivesTheThankYouMessageThenEnds()
+    Public Sub NoFolderGivesTheThankYouMessageThenEnds()
         Dim run As New Run("")
         run.AnswerMessage()
         Assert.True(run.Ended(30))
@@ -43,7 +43,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job2_CataloguesEveryFolderAndFile()
+    Public Sub CataloguesEveryFolderAndFile()
         Dim root = Tree()
         Dim run As New Run("""" & root & """")
         Assert.True(run.Ended())
@@ -62,7 +62,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job3_WindowShowsPathCountsTimeAndRate()
+    Public Sub WindowShowsPathCountsTimeAndRate()
         Dim root = BigTree()
         Dim run As New Run(root)
         Run.WindowOf("^Cataloguing")
@@ -77,7 +77,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job4_CancelStopsTheWalkAndMarksTheTitle()
+    Public Sub CancelStopsTheWalkAndMarksTheTitle()
         Dim root = BigTree()
         Dim run As New Run(root)
         Run.WindowOf("^Cataloguing")
@@ -89,7 +89,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job5_ClosingTheWindowFinishesTheWorkbook()
+    Public Sub ClosingTheWindowFinishesTheWorkbook()
         Dim root = BigTree()
         Dim run As New Run(root)
         Run.WindowOf("^Cataloguing")
@@ -101,7 +101,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job6_DocumentsLibraryCataloguesTheHomeFolder()
+    Public Sub DocumentsLibraryCataloguesTheHomeFolder()
         Dim home = Dirs.Make()
         File.WriteAllText(Path.Combine(home, "letter.txt"), "dear")
         Dim run As New Run("""::{031E4825-7B94-4dc3-B131-E946B44C8DD5}\Documents.library-ms""", New Dictionary(Of String, String) From {{"HOME", home}})
@@ -111,7 +111,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job7And8_StandardAndDocumentMetadataComeFromTheFiles()
+    Public Sub StandardAndDocumentMetadataComeFromTheFiles()
         Dim root = Dirs.Make()
         Samples.Docx(Path.Combine(root, "report.docx"))
         File.WriteAllText(Path.Combine(root, "notes.txt"), "hello")
@@ -127,7 +127,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job9And12_PhotoGpsAndImageMetadataUnderImportedHeadings()
+    Public Sub PhotoGpsAndImageMetadataUnderImportedHeadings()
         Dim root = Dirs.Make()
         Samples.JpegAndPng(root)
         Dim run As New Run(root)
@@ -149,7 +149,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job10_MediaMetadataComesFromAudioAndVideoFiles()
+    Public Sub MediaMetadataComesFromAudioAndVideoFiles()
         Dim root = Dirs.Make()
         Samples.WavAndAvi(root)
         Dim run As New Run(root)
@@ -164,7 +164,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job11_OutlookMessagesFillTheOutlookColumns()
+    Public Sub OutlookMessagesFillTheOutlookColumns()
         Dim root = Dirs.Make()
         Dim attachment = Path.Combine(Dirs.Make(), "note.txt")
         File.WriteAllText(attachment, "attached text")
@@ -184,7 +184,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job13_UnreadableFolderAndFileKeepTheirRows()
+    Public Sub UnreadableFolderAndFileKeepTheirRows()
         Dim root = Dirs.Make()
         Directory.CreateDirectory(Path.Combine(root, "locked", "inner"))
         Dim deep = root
@@ -206,7 +206,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job14_OldExcelWithTooManyColumnsGivesTheMessageAndNoWorkbook()
+    Public Sub OldExcelWithTooManyColumnsGivesTheMessageAndNoWorkbook()
         Dim run As New Run(Tree(), New Dictionary(Of String, String) From {{"EXCEL_STUB_VERSION", "11.0"}})
         run.AnswerMessage()
         Assert.True(run.Ended(30))
@@ -214,7 +214,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job15_NoExcelGivesTheMessageAndEnds()
+    Public Sub NoExcelGivesTheMessageAndEnds()
         Dim program = Dirs.Make()
         For Each file In Directory.GetFiles(Path.GetDirectoryName(Run.Exe)).Where(Function(f) Path.GetFileName(f) <> "Excel.dll")
             IO.File.Copy(file, Path.Combine(program, Path.GetFileName(file)))
