@@ -84,10 +84,10 @@ Partial Public Class Engine
         Time = timResult
         ' Skip the rate when no time has elapsed, so there is no division by zero.
         If timResult.Duration().TotalSeconds = 0 Then GoTo LetContinue
-        answercalc = (lngRowVirtual - lngTitle - lngFolderCount) / timResult.Duration().TotalSeconds
+        dblFileRate = (lngRowVirtual - lngTitle - lngFolderCount) / timResult.Duration().TotalSeconds
         ' Whole numbers above 99.5, one decimal below. For example, 150.6 gives 151 and 12.34
         ' gives 12.3.
-        If answercalc > 99.5 Then FileRate = Int(answercalc + 0.5) Else FileRate = Int(answercalc * 10 + 0.5) / 10
+        If dblFileRate > 99.5 Then FileRate = Int(dblFileRate + 0.5) Else FileRate = Int(dblFileRate * 10 + 0.5) / 10
 LetContinue:
         ' Restarts the refresh throttle used in NextLine.
         timLastUpdate = Now

@@ -150,7 +150,7 @@ Partial Public Class Engine
     Private strstartstart As String
     Private strstartstart2 As String
     Dim datstart As Date = Now
-    Dim answercalc As Double
+    Dim dblFileRate As Double
     Dim Timer As New Timers.Timer
     Dim intFileLimit As Long
     Dim intBlank As Long = 1
